@@ -254,7 +254,7 @@ Partial Public Class Main
         ' halfway between two columns.
         Angle = 92.25
         Do
-            SinAngle = Sin(Angle * 3.141592 / 180)
+            SinAngle = Math.Sin(Angle * 3.141592 / 180)
             CosAngle = Cos(Angle * 3.141592 / 180)
             ' Rings are 35 pixels apart, and the extra 17 puts the lights halfway between rings.
             ' Rad 2 gives a radius of 87 pixels.
@@ -279,7 +279,7 @@ Partial Public Class Main
         Ct = 1
         Angle = 92.25
         Do
-            SinAngle = Sin(Angle * 3.141592 / 180)
+            SinAngle = Math.Sin(Angle * 3.141592 / 180)
             CosAngle = Cos(Angle * 3.141592 / 180)
             RowD = Rad * 35 + 17
             XX2 = Convert.ToInt32(OffsetX + Int(RowD * CosAngle))
