@@ -117,18 +117,18 @@ I2 = RangePlays(I)
 
 PlayI = I2
 
-If Plays(PlayI).DIR = "V" Then
+If Plays2(PlayI).DIR = "V" Then
                                                     
     'Add new letters to board (vertically)
                                                    
     I = 0
     ' Only empty squares take a tile. Occupied squares keep their letter and spend nothing from
     ' the rack.
-    For K = Plays(I2).ROW To Plays(I2).ROW + Plays(I2).WRD.Length - 1
-        If Board(K, Plays(I2).COL).USED = False Then
+    For K = Plays2(I2).ROW To Plays2(I2).ROW + Plays2(I2).WRD.Length - 1
+        If Board(K, Plays2(I2).COL).USED = False Then
                                                             
                                                             
-            String2 = Plays(I2).WRD.Substring(K - Plays(I2).ROW, 1)
+            String2 = Plays2(I2).WRD.Substring(K - Plays2(I2).ROW, 1)
                                                             
             'Check for letter in holding area
             LetIn = False
@@ -153,7 +153,7 @@ If Plays(PlayI).DIR = "V" Then
             PlayerTiles(Player, J).LETT = " "
             PlayerTiles(Player, J).PTS = 0
             
-            Col1 = Plays(I2).COL
+            Col1 = Plays2(I2).COL
             
             ' The board holds the played letter rather than "*", and its points come from the
             ' letter groups below even when a blank supplied it. A letter in no group keeps the
@@ -184,11 +184,11 @@ If Plays(PlayI).DIR = "V" Then
 
 End If
 
-If Plays(PlayI).DIR = "H" Then
+If Plays2(PlayI).DIR = "H" Then
                     
     'Add new letters to board (horzontally)
                     
-    Select Case Plays(PlayI).ROW
+    Select Case Plays2(PlayI).ROW
         Case 1
             ' Row 1 spaces letters every 16 columns, down to every column on row 11. Columns past
             ' 80 wrap to the start: at row 1, column 70, a three-letter word lands on columns 70,
@@ -217,16 +217,16 @@ If Plays(PlayI).DIR = "H" Then
     End Select
                     
     I = 0
-    For K = Plays(I2).COL To Plays(I2).COL + (Plays(I2).WRD.Length - 1) * Fact Step Fact
+    For K = Plays2(I2).COL To Plays2(I2).COL + (Plays2(I2).WRD.Length - 1) * Fact Step Fact
             
         Col1 = K
         Do While Col1 > 80
             Col1 = Col1 - 80
         Loop
                         
-        If Board(Plays(I2).ROW, Col1).USED = False Then
+        If Board(Plays2(I2).ROW, Col1).USED = False Then
                         
-        String2 = Plays(I2).WRD.Substring(I, 1)
+        String2 = Plays2(I2).WRD.Substring(I, 1)
                     
         'Check for letter in holding area
         LetIn = False
@@ -248,7 +248,7 @@ If Plays(PlayI).DIR = "H" Then
         PlayerTiles(Player, J).LETT = " "
         PlayerTiles(Player, J).PTS = 0
 
-        Row1 = Plays(I2).ROW
+        Row1 = Plays2(I2).ROW
                             
         Board(Row1, Col1).LETT = String2
                 
@@ -287,9 +287,9 @@ NumLets = 0
                 
 ' Placement above sets LETT and PTS but never USED, so squares filled this turn still read as
 ' unused here and are the ones recorded in Lets as the newly placed tiles.
-If Plays(PlayI).DIR = "H" Then
+If Plays2(PlayI).DIR = "H" Then
         
-    Select Case Plays(PlayI).ROW
+    Select Case Plays2(PlayI).ROW
     Case 1
         Fact = 16
     Case 2
@@ -315,8 +315,8 @@ If Plays(PlayI).DIR = "H" Then
     End Select
                     
         
-    I = Plays(PlayI).ROW
-    For K = Plays(PlayI).COL To Plays(PlayI).COL + Plays(PlayI).WRD.Length * Fact - Fact Step Fact
+    I = Plays2(PlayI).ROW
+    For K = Plays2(PlayI).COL To Plays2(PlayI).COL + Plays2(PlayI).WRD.Length * Fact - Fact Step Fact
         Col1 = K
         If Col1 > 80 Then Col1 = Col1 - 80
             If Board(I, Col1).USED = False Then
@@ -328,9 +328,9 @@ If Plays(PlayI).DIR = "H" Then
 End If
         
         
-If Plays(PlayI).DIR = "V" Then
-    J = Plays(PlayI).COL
-    For K = Plays(PlayI).ROW To Plays(PlayI).ROW + Plays(PlayI).WRD.Length - 1
+If Plays2(PlayI).DIR = "V" Then
+    J = Plays2(PlayI).COL
+    For K = Plays2(PlayI).ROW To Plays2(PlayI).ROW + Plays2(PlayI).WRD.Length - 1
         If Board(K, J).USED = False Then
             NumLets = NumLets + 1
             Lets(NumLets, 1) = K

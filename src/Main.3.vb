@@ -152,6 +152,9 @@ Partial Public Class Main
 
             Next
 
+            ' An exchange counts toward the pass total before the next player's turn.
+            Pass += 1
+
             Player = 3 - Player
 
             ChangeColor()
@@ -159,10 +162,6 @@ Partial Public Class Main
             NumLets = 0
 
             PlayerPlay(Player)
-
-            ' An exchange counts toward the pass total, but it is added only after PlayerPlay has
-            ' run for the next player.
-            Pass += 1
 
         End If
 
@@ -354,7 +353,7 @@ Partial Public Class Main
         String1 = ""
 
         For I = 1 To 7
-            String1 += PlayerTiles(2, I).LETT
+            String1 += PlayerTiles(Player, I).LETT
         Next
 
         ' old rack

@@ -108,7 +108,7 @@ GWasFound:
     Sub Play()
         ' And binds before Or, so the stored computer score is used on a computer turn at levels 1
         ' to 4, or on any turn at level 5.
-        If Level >= 1 And Level <= 4 And Player = 2 Or Level = 5 Then CurScore = Plays(PlayI).SCR
+        If Level >= 1 And Level <= 4 And Player = 2 Or Level = 5 Then CurScore = Plays2(PlayI).SCR
         ' A zero score leaves the board, rack and turn untouched.
         If CurScore = 0 Then Exit Sub
         Changed = True
@@ -261,6 +261,8 @@ GWasFound:
         Me.Refresh()
         DrawYellow = True
         DrawBoard(True)
+        Timer1.Enabled = True
+        TimerRack.Enabled = True
         If Level >= 1 And Level <= 4 And Player = 2 Or Level = 5 Then NumLets = 0
         If Level = 5 Then DrawRack(True)
         If Level <> 5 Then PlayerPlay(Player)

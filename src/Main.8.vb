@@ -237,7 +237,7 @@ Partial Public Class Main
             End If
 
             SelectPlay()
-            StartCol = Plays(PlayI).COL
+            StartCol = Plays2(PlayI).COL
             ' StartCol is forced odd, wrapping 81 to 1 (COL 80 becomes 81, then 1). The drawing
             ' then starts on a column that carries a long-radius spoke.
             If StartCol Mod 2 <> 1 Then

@@ -421,8 +421,8 @@ Partial Public Class Main
         Changed = False
         CurScore = 0
         Me.Text = "Wheel of Words 2.0 " & Language
+        ReadWords()
         If Not GameOver Then
-            ReadWords()
             pnlRack.Enabled = True
             DrawRack(True)
             ' At level 5 only Play stays enabled, and PressEnter is called instead of PlayerPlay.

@@ -197,7 +197,7 @@ Public Class Records
         If (I1 Mod 9) <> 0 Then
             MsgBox("Records file has been corrupted.")
             FileIn.Close()
-            fileInfo1.Create()
+            fileInfo1.Create().Close()
             Exit Sub
         End If
 
