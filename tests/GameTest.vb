@@ -95,6 +95,19 @@ Public MustInherit Class GameTest
         Messages.Clear()
     End Sub
 
+    ''' <summary>Clicks the board on the cell at ring RowX, column ColX, as the wheel is drawn.</summary>
+    Protected Sub ClickCell(ByVal RowX As Integer, ByVal ColX As Integer)
+        Dim Radians As Double = (ColX - StartCol) * 4.5 * Math.PI / 180
+        Raise(Game, "pnlBoard_MouseClick", Click(CInt(380 + 35 * RowX * Math.Sin(Radians)), CInt(15 + 35 * RowX * Math.Cos(Radians))))
+    End Sub
+
+    ''' <summary>Clicks the rack on each of the slots in turn.</summary>
+    Protected Sub ClickRack(ByVal ParamArray Slots() As Integer)
+        For Each Slot As Integer In Slots
+            Raise(Game, "pnlRack_MouseClick", Click(28 + 36 * (Slot - 1), 18))
+        Next
+    End Sub
+
     ''' <summary>Puts Letters on Player's rack, slot 1 onwards, with their points.</summary>
     Protected Shared Sub SetRack(ByVal PlayerX As Integer, ByVal Letters As String)
         For Slot As Integer = 1 To 7
