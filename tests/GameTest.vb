@@ -1,5 +1,8 @@
 Imports System.Reflection
 
+' The game keeps its state in shared fields and draws through one display: one test at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Base of the tests that drive the game's forms. MsgBox and InputBox are answered by a WinForms
 ''' timer on the test's own thread, which ticks inside the dialog's modal loop: it records the
@@ -126,6 +129,11 @@ Public MustInherit Class GameTest
 
     Protected Shared Function Rack(ByVal PlayerX As Integer) As String
         Return String.Concat(Enumerable.Range(1, 7).Select(Function(Slot) PlayerTiles(PlayerX, Slot).LETT))
+    End Function
+
+    ''' <summary>The letters of Tiles in alphabetical order, without the spaces.</summary>
+    Protected Shared Function Sorted(ByVal Tiles As String) As String
+        Return String.Concat(Tiles.Replace(" ", "").OrderBy(Function(C) C))
     End Function
 
     Protected Shared Function BagCount() As Integer
