@@ -347,6 +347,7 @@ Partial Public Class Main
             ' An empty file is rejected before any game state is touched.
             If OurStream.EndOfStream Then
                 OpenFile = False
+                OurStream.Close()
                 Exit Function
             End If
             ' Text layout: five lines per cell (letter, points, used, bonus, player) for 11 x 80
@@ -367,6 +368,7 @@ Partial Public Class Main
             ' A file that ends after the board returns False with the board already overwritten.
             If OurStream.EndOfStream Then
                 OpenFile = False
+                OurStream.Close()
                 Exit Function
             End If
             For I As Integer = 1 To 2
