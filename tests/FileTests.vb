@@ -1,0 +1,31 @@
+Public Class FileTests
+    Inherits GameTest
+
+    <Fact>
+    Public Sub SaveExitWritesTheGameFileInItsLayout()
+        NewGame(StartMenu.radLevel2, StartMenu.radFrench, StartMenu.radSugNo)
+        SetRack(1, "ABCDEFG")
+        Scores(1, 1) = 31
+        Raise(Game, "ToolStripMenuItem3_Click")
+        Dim Lines() As String = IO.File.ReadAllLines(GameFile)
+        ' Five lines a cell for 11 x 80 cells, two a rack slot for 2 x 8 slots, then 17 lines.
+        Assert.Equal(4400 + 32 + 17, Lines.Length)
+        Assert.Equal({" ", "0", "False", "DL", "0"}, Lines.Take(5))
+        Assert.Equal({"A", "1", "B", "3"}, Lines.Skip(4400 + 2).Take(4))
+        Assert.Equal({"1", "1", "2", "31"}, Lines.Skip(4433).Take(4))
+        Assert.Equal({"False", "0", "0", "P1", "Computer 2", "French", "False"}, Lines.Skip(4442))
+    End Sub
+
+    <Fact>
+    Public Sub AnEmptyOrShortGameFileOpensTheStartMenu()
+        IO.File.WriteAllText(GameFile, "")
+        Assert.False(Game.OpenFile())
+        IO.File.WriteAllLines(GameFile, Enumerable.Repeat("0", 4400))
+        Assert.False(Game.OpenFile())
+        Game.Show()
+        Pump(Function() StartMenu.Visible)
+        Assert.True(StartMenu.Visible)
+        Assert.False(Started)
+    End Sub
+
+End Class
