@@ -1,19 +1,6 @@
 Public Class ComputerTests
     Inherits GameTest
 
-    ''' <summary>The letters on the board along the cells of Play.</summary>
-    Private Shared Function BoardWord(ByVal Play As PlayType) As String
-        Dim Letters As String = ""
-        For Index As Integer = 0 To Play.WRD.Length - 1
-            If Play.DIR = "V" Then
-                Letters &= Board(Play.ROW + Index, Play.COL).LETT
-            Else
-                Letters &= Board(Play.ROW, (Play.COL + Index * Factor(Play.ROW) - 1) Mod 80 + 1).LETT
-            End If
-        Next
-        Return Letters
-    End Function
-
     Private Shared Function TopRank() As Integer
         Return Enumerable.Range(1, PlayNum2).Max(Function(Index) Plays2(Index).RANK)
     End Function

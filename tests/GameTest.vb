@@ -136,6 +136,19 @@ Public MustInherit Class GameTest
         Return String.Concat(Tiles.Replace(" ", "").OrderBy(Function(C) C))
     End Function
 
+    ''' <summary>The letters on the board along the cells of Play.</summary>
+    Friend Shared Function BoardWord(ByVal Play As PlayType) As String
+        Dim Letters As String = ""
+        For Index As Integer = 0 To Play.WRD.Length - 1
+            If Play.DIR = "V" Then
+                Letters &= Board(Play.ROW + Index, Play.COL).LETT
+            Else
+                Letters &= Board(Play.ROW, (Play.COL + Index * Factor(Play.ROW) - 1) Mod 80 + 1).LETT
+            End If
+        Next
+        Return Letters
+    End Function
+
     Protected Shared Function BagCount() As Integer
         Return TilesUsed.Count(Function(C) C <> " "c)
     End Function

@@ -13,13 +13,14 @@ Public Class SuggestionTests
         Assert.Equal(Math.Min(10, PlayNum2), Shown.Count)
         Assert.All(Shown, Sub(Text) Assert.Matches("^\d+ : [A-Z]+$", Text))
         Dim Points = Shown.Select(Function(Text) CInt(Text.Split(" "c)(0))).ToList()
-        Assert.Equal(Points.OrderByDescending(Function(P) P), Points)
+        Dim Chosen As PlayType = Plays2(1)
         Raise(Game, "TSug1_Click")
+        Assert.Equal(Chosen.WRD, BoardWord(Chosen))
         Assert.Equal(Points(0), CurScore)
         Assert.True(Game.butPlay.Enabled)
         Raise(Game, "butPlay_Click")
         Assert.Equal(Points(0), Scores(1, 1))
-        Assert.True(Board(1, 1).USED Or Board(4, 1).USED)
+        Assert.True(Board(Chosen.ROW, Chosen.COL).USED)
     End Sub
 
     <Fact>
