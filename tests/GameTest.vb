@@ -94,6 +94,9 @@ Public MustInherit Class GameTest
         Inputs.Enqueue("P1")
         Inputs.Enqueue("P2")
         Raise(StartMenu, "butOK_Click")
+        ' From here on the bag and the computer draw the same numbers on every run.
+        Rnd(-1)
+        Randomize(7)
         Inputs.Clear()
         Messages.Clear()
     End Sub

@@ -3,8 +3,6 @@ Public Class PlayTests
 
     Private Sub NewHumanGame(ByVal Letters As String)
         NewGame(StartMenu.rad2Player)
-        Rnd(-1)
-        Randomize(7)
         SetRack(1, Letters)
     End Sub
 
