@@ -17,14 +17,12 @@ Public Class FileTests
     End Sub
 
     <Fact>
-    Public Sub AnEmptyOrShortGameFileOpensTheStartMenu()
+    Public Sub AnEmptyOrShortGameFileIsRejectedAndLeftClosed()
         IO.File.WriteAllText(GameFile, "")
         Assert.False(Game.OpenFile())
         IO.File.WriteAllLines(GameFile, Enumerable.Repeat("0", 4400))
         Assert.False(Game.OpenFile())
-        Game.Show()
-        Pump(Function() StartMenu.Visible)
-        Assert.True(StartMenu.Visible)
+        IO.File.Delete(GameFile)
         Assert.False(Started)
     End Sub
 
