@@ -81,13 +81,18 @@ Public MustInherit Class GameTest
         Loop
     End Sub
 
+    ''' <summary>Shows the program's window, as at start-up, and runs its timers until Done.</summary>
+    Protected Sub StartProgram(ByVal Done As Func(Of Boolean))
+        Game.Show()
+        Pump(Done)
+    End Sub
+
     ''' <summary>
     ''' Starts the program's window, which opens the Start Menu when no game is saved, and starts a
     ''' game there with the given choices checked; the names asked for are P1 and P2.
     ''' </summary>
     Protected Sub NewGame(ByVal ParamArray Choices() As RadioButton)
-        Game.Show()
-        Pump(Function() StartMenu.Visible)
+        StartProgram(Function() StartMenu.Visible)
         For Each Choice As RadioButton In Choices
             Choice.Checked = True
         Next

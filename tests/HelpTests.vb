@@ -34,8 +34,7 @@ Public Class HelpTests
         GameOver = True
         Raise(Game, "ToolStripMenuItem3_Click")
         MaxI = -1
-        Game.Show()
-        Pump(Function() Started)
+        StartProgram(Function() Started)
         Assert.True(GameOver)
         Raise(Game, "ToolStripMenuItem6_Click")
         Assert.Contains("AB", Messages.Last().Split())

@@ -20,8 +20,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub CancelLeavesTheStartMenuWithoutAGame()
-        Game.Show()
-        Pump(Function() StartMenu.Visible)
+        StartProgram(Function() StartMenu.Visible)
         Dim Shown As Menu1 = StartMenu
         Raise(Shown, "butCancel_Click")
         Assert.False(Started)
@@ -45,8 +44,7 @@ Public Class StartTests
         Board(5, 1).LETT = " "
         Game.ClearRacks()
         Language = "English"
-        Game.Show()
-        Pump(Function() Started)
+        StartProgram(Function() Started)
         Assert.Equal("Q", Board(5, 1).LETT)
         Assert.True(Board(5, 1).USED)
         Assert.Equal(Racks, Rack(1) & Rack(2))
@@ -60,8 +58,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub StartUpWithoutASavedGameOpensTheStartMenu()
-        Game.Show()
-        Pump(Function() StartMenu.Visible)
+        StartProgram(Function() StartMenu.Visible)
         Assert.True(StartMenu.Visible)
         Assert.False(Started)
     End Sub
