@@ -39,6 +39,9 @@ Public Class ComputerTests
     <Fact>
     Public Sub Level5PlaysOneMovePerPlayAndRedrawsAfterIt()
         NewGame(StartMenu.radLevel5)
+        ' Racks drawn at random can hold no word at all, and the side would exchange instead.
+        SetRack(1, "CATSDOG")
+        SetRack(2, "DOGEARS")
         Game.Timer1.Enabled = False
         Game.TimerRack.Enabled = False
         Raise(Game, "butPlay_Click")
@@ -50,7 +53,7 @@ Public Class ComputerTests
         Assert.True(Game.TimerRack.Enabled)
         Raise(Game, "butPlay_Click")
         Assert.Equal(1, Player)
-        Assert.True(Turn = 3 Or Pass = 1)
+        Assert.Equal(3, Turn)
     End Sub
 
     <Fact>
