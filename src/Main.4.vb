@@ -262,10 +262,10 @@ GWasFound:
         DrawYellow = True
         DrawBoard(True)
         Timer1.Enabled = True
-        TimerRack.Enabled = True
         If Level >= 1 And Level <= 4 And Player = 2 Or Level = 5 Then NumLets = 0
         If Level = 5 Then DrawRack(True)
         If Level <> 5 Then PlayerPlay(Player)
+        TimerRack.Enabled = True
     End Sub
 
 End Class

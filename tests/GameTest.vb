@@ -15,6 +15,8 @@ Public MustInherit Class GameTest
     Protected ReadOnly Messages As New List(Of String)
     Protected ReadOnly Inputs As New Queue(Of String)
     Private WithEvents Answerer As New Timer With {.Interval = 20}
+    ''' <summary>Called with each message while its MsgBox is still shown.</summary>
+    Protected WhileShown As Action(Of String)
 
     Protected Shared ReadOnly ScoresFolder As String = IO.Path.Combine(Application.StartupPath, "Scores")
     Protected Shared ReadOnly GameFile As String = IO.Path.Combine(ScoresFolder, "Game.txt")
@@ -53,6 +55,7 @@ Public MustInherit Class GameTest
             Dim Box As TextBox = Dialog.Controls.OfType(Of TextBox)().FirstOrDefault()
             If Text IsNot Nothing Then
                 Messages.Add(CStr(Text.GetValue(Dialog)))
+                WhileShown?.Invoke(Messages.Last())
                 Dialog.DialogResult = If(Dialog.Controls.OfType(Of Button)().Any(Function(B) B.Text = "Yes"), DialogResult.Yes, DialogResult.OK)
             ElseIf Box IsNot Nothing Then
                 Messages.Add(Dialog.Controls.OfType(Of Label)().First().Text)

@@ -46,6 +46,20 @@ Public Class PlayTests
     End Sub
 
     <Fact>
+    Public Sub NextRackIsDrawnOnlyAfterTheHandOverMessage()
+        NewHumanGame("CATSDOG")
+        Pump(Function() Not Game.TimerRack.Enabled)
+        Dim RackTimerOnHandOver As Boolean = True
+        WhileShown = Sub(Message) If Message.EndsWith("it's your turn.") Then RackTimerOnHandOver = Game.TimerRack.Enabled
+        ClickCell(5, 1)
+        ClickRack(1, 2, 3)
+        Raise(Game, "butPlay_Click")
+        Assert.Contains("P2, it's your turn.", Messages)
+        Assert.False(RackTimerOnHandOver)
+        Assert.True(Game.TimerRack.Enabled)
+    End Sub
+
+    <Fact>
     Public Sub WordsNotInTheListAreShownAndNothingIsPlayed()
         NewHumanGame("TCAXXXX")
         ClickCell(5, 1)
