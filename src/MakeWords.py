@@ -16,7 +16,8 @@ for language, pattern in SOURCES.items():
     words = set()
     for line in open(glob.glob(pattern)[0], encoding='utf-8'):
         fields = line.split()
-        if not fields:
+        # English names and abbreviations begin with a capital; German nouns do too, and stay.
+        if not fields or language == 'English' and not line[0].islower():
             continue
         word = fields[0].replace('-', '') if language == 'Chinese' else line.strip()
         word = ''.join(c for c in unicodedata.normalize('NFD', word) if not unicodedata.combining(c)).upper()
