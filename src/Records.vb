@@ -205,7 +205,7 @@ Public Class Records
         FileIn = New System.IO.StreamReader(FileName)
         NumRecs = 0
         Do While Not FileIn.EndOfStream
-            ' Records beyond the array limit are not stored.
+            ' Records beyond the array limit are neither read nor stored.
             If NumRecs < (MaxRecs - 3) Then
                 NumRecs = NumRecs + 1
                 ' This read order must match the write order in butOK_Click: NAME1, SCORE1, NAME2,
@@ -227,6 +227,8 @@ Public Class Records
                 ' Delete marks are never stored in the file. Every load clears them, and they last
                 ' only until Save / EXIT.
                 Recs(NumRecs).DEL = False
+            Else
+                Exit Do
             End If
         Loop
 

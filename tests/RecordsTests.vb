@@ -93,6 +93,15 @@ Public Class RecordsTests
     End Sub
 
     <Fact>
+    Public Sub ARecordsFileLongerThanTheArrayStillLoads()
+        IO.File.WriteAllLines(RecordsFile, Enumerable.Range(1, 19998).SelectMany(Function(N) Record("BOB", N, "AMY", 1, 100, 0, "E", False)))
+        Dim Window As Records = RecordsWindow
+        Dim Loading As New Threading.Thread(AddressOf Window.ReadFiles) With {.IsBackground = True}
+        Loading.Start()
+        Assert.True(Loading.Join(30000))
+    End Sub
+
+    <Fact>
     Public Sub WithoutARecordsFileTheWindowSaysSo()
         Dim Window As Records = RecordsWindow
         Window.Show()
