@@ -33,6 +33,7 @@ DoWhile:
 
         If String1.Length >= String2.Length AndAlso
         String2 = String1.Substring(0, String2.Length) Then
+            CurrI = FirstI
             Flag = True
             GoTo Done
         End If
@@ -41,6 +42,7 @@ DoWhile:
 
         If String1.Length >= String2.Length AndAlso
         String2 = String1.Substring(0, String2.Length) Then
+            CurrI = LastI
             Flag = True
             GoTo Done
         End If
@@ -143,6 +145,7 @@ DoWhile:
         String1 = ShortList(LastI)
         If String1.Length >= String2.Length AndAlso
         String2 = String1.Substring(0, String2.Length) Then
+            CurrI = LastI
             Flag = True
             GoTo Done
         End If
@@ -150,6 +153,7 @@ DoWhile:
         String1 = ShortList(FirstI)
         If String1.Length >= String2.Length AndAlso
         String2 = String1.Substring(0, String2.Length) Then
+            CurrI = FirstI
             Flag = True
             GoTo Done
         End If
@@ -164,8 +168,8 @@ DoWhile:
         CurrI = Int((LastI + FirstI) / 2)
 
         Ct = Ct + 1
-        ' Ten passes at most bound this search.
-        If Ct > 9 Then GoTo EndDo
+        ' Twenty passes at most, as in MakeShortList: ShortList holds up to 10000 entries.
+        If Ct > 19 Then GoTo EndDo
         GoTo DoWhile
 EndDo:
 

@@ -246,6 +246,9 @@ Partial Module Computer
                                         ' follow it. The deeper levels use MakeShorterList for the
                                         ' same gate.
                                         If MakeShortList(String3) Then
+                                            ' A ShorterList left by a deeper tile or an earlier search holds another prefix,
+                                            ' so the words here are checked against ShortList and the full list only.
+                                            NShorterList = 0
 
                                             ' A span made only of placed tiles is neither checked
                                             ' nor recorded. The search still goes deeper, because
@@ -647,6 +650,8 @@ Partial Module Computer
                                                                                                                     PlayerTiles(Player, i7).LETT = L7
 
                                                                                                                 Next i7
+                                                                                                                ' The deeper search moved LRow0; the word of the tile before Row7 ends on the row above Row7.
+                                                                                                                LRow0 = Row7 - 1
 
                                                                                                             End If
 
@@ -662,6 +667,8 @@ Partial Module Computer
                                                                                                     PlayerTiles(Player, i6).LETT = L6
 
                                                                                                 Next i6
+                                                                                                ' The deeper search moved LRow0; the word of the tile before Row6 ends on the row above Row6.
+                                                                                                LRow0 = Row6 - 1
 
                                                                                             End If
 
@@ -674,6 +681,8 @@ Partial Module Computer
                                                                                     PlayerTiles(Player, i5).LETT = L5
 
                                                                                 Next i5
+                                                                                ' The deeper search moved LRow0; the word of the tile before Row5 ends on the row above Row5.
+                                                                                LRow0 = Row5 - 1
 
                                                                             End If
 
@@ -686,6 +695,8 @@ Partial Module Computer
                                                                     PlayerTiles(Player, i4).LETT = L4
 
                                                                 Next i4
+                                                                ' The deeper search moved LRow0; the word of the tile before Row4 ends on the row above Row4.
+                                                                LRow0 = Row4 - 1
 
                                                             End If
 
@@ -698,6 +709,8 @@ Partial Module Computer
                                                     PlayerTiles(Player, i3).LETT = L3
 
                                                 Next i3
+                                                ' The deeper search moved LRow0; the word of the tile before Row3 ends on the row above Row3.
+                                                LRow0 = Row3 - 1
 
                                             End If
                                         End If

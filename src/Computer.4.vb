@@ -196,6 +196,9 @@ Partial Module Computer
                                     ' placement built on them is tried, so the whole deeper search
                                     ' for this pair of tiles is cut off here.
                                     If MakeShortList(String3) Then
+                                        ' A ShorterList left by a deeper tile or an earlier search holds another prefix,
+                                        ' so the words here are checked against ShortList and the full list only.
+                                        NShorterList = 0
                                         ' A word is scored only if it includes at least one tile
                                         ' already on the board.
                                         If TrueIn Then
@@ -536,30 +539,45 @@ Partial Module Computer
                                                                                                                 ' overwritten on entry to this pass.
                                                                                                                 PlayerTiles(Player, I7).LETT = L7
                                                                                                             Loop Until I7 = 7
+                                                                                                            ' The deeper search moved LCol0; the word of the tile before Col7 ends on the cell before Col7.
+                                                                                                            LCol0 = Col7 - Fact
+                                                                                                            If LCol0 < 1 Then LCol0 += 80
                                                                                                         End If
                                                                                                     End If
                                                                                                     RemoveWordHor(Row, Col6, L6)
                                                                                                 End If
                                                                                                 PlayerTiles(Player, I6).LETT = L6
                                                                                             Loop Until I6 = 7
+                                                                                            ' The deeper search moved LCol0; the word of the tile before Col6 ends on the cell before Col6.
+                                                                                            LCol0 = Col6 - Fact
+                                                                                            If LCol0 < 1 Then LCol0 += 80
                                                                                         End If
                                                                                     End If
                                                                                     RemoveWordHor(Row, Col5, L5)
                                                                                 End If
                                                                                 PlayerTiles(Player, I5).LETT = L5
                                                                             Loop Until I5 = 7
+                                                                            ' The deeper search moved LCol0; the word of the tile before Col5 ends on the cell before Col5.
+                                                                            LCol0 = Col5 - Fact
+                                                                            If LCol0 < 1 Then LCol0 += 80
                                                                         End If
                                                                     End If
                                                                     RemoveWordHor(Row, Col4, L4)
                                                                 End If
                                                                 PlayerTiles(Player, I4).LETT = L4
                                                             Loop Until I4 = 7
+                                                            ' The deeper search moved LCol0; the word of the tile before Col4 ends on the cell before Col4.
+                                                            LCol0 = Col4 - Fact
+                                                            If LCol0 < 1 Then LCol0 += 80
                                                         End If
                                                     End If
                                                     RemoveWordHor(Row, Col3, L3)
                                                 End If
                                                 PlayerTiles(Player, I3).LETT = L3
                                             Loop Until I3 = 7
+                                            ' The deeper search moved LCol0; the word of the tile before Col3 ends on the cell before Col3.
+                                            LCol0 = Col3 - Fact
+                                            If LCol0 < 1 Then LCol0 += 80
                                         End If
                                     End If
                                     RemoveWordHor(Row, Col2, L2)

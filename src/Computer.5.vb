@@ -237,6 +237,9 @@ Partial Module Computer
                                     ' skips every 3- to 7-letter play built on this placement.
                                     ' Levels 3 to 7 use MakeShorterList instead.
                                     If MakeShortList(String3) = True Then
+                                        ' A ShorterList left by a deeper tile or an earlier search holds another prefix,
+                                        ' so the words here are checked against ShortList and the full list only.
+                                        NShorterList = 0
                                         If TrueIn = True Then 'only if there is a previous letter on the board will play be made
                                             ' Unlike the deeper levels, a 2-letter play is not
                                             ' recorded when its span starts at C1 and ends at
@@ -638,6 +641,9 @@ Partial Module Computer
                                                                                                                 ' the outer levels.
                                                                                                                 playerTiles(Player, I7).LETT = L7
                                                                                                             Loop Until I7 = 7
+                                                                                                            ' The deeper search moved LCol0; the word of the tile before Col7 ends on the cell before Col7.
+                                                                                                            LCol0 = Col7 - Fact
+                                                                                                            If LCol0 < 1 Then LCol0 += 80
                                                                                                         End If
                                                                                                     End If
 
@@ -646,6 +652,9 @@ Partial Module Computer
 
                                                                                                 playerTiles(Player, I6).LETT = L6
                                                                                             Loop Until I6 = 7
+                                                                                            ' The deeper search moved LCol0; the word of the tile before Col6 ends on the cell before Col6.
+                                                                                            LCol0 = Col6 - Fact
+                                                                                            If LCol0 < 1 Then LCol0 += 80
                                                                                         End If
                                                                                     End If
 
@@ -654,6 +663,9 @@ Partial Module Computer
 
                                                                                 playerTiles(Player, I5).LETT = L5
                                                                             Loop Until I5 = 7
+                                                                            ' The deeper search moved LCol0; the word of the tile before Col5 ends on the cell before Col5.
+                                                                            LCol0 = Col5 - Fact
+                                                                            If LCol0 < 1 Then LCol0 += 80
                                                                         End If
                                                                     End If
 
@@ -662,6 +674,9 @@ Partial Module Computer
 
                                                                 playerTiles(Player, I4).LETT = L4
                                                             Loop Until I4 = 7
+                                                            ' The deeper search moved LCol0; the word of the tile before Col4 ends on the cell before Col4.
+                                                            LCol0 = Col4 - Fact
+                                                            If LCol0 < 1 Then LCol0 += 80
                                                         End If
                                                     End If
 
@@ -670,6 +685,9 @@ Partial Module Computer
 
                                                 playerTiles(Player, I3).LETT = L3
                                             Loop Until I3 = 7
+                                            ' The deeper search moved LCol0; the word of the tile before Col3 ends on the cell before Col3.
+                                            LCol0 = Col3 - Fact
+                                            If LCol0 < 1 Then LCol0 += 80
                                         End If
                                     End If
 

@@ -75,14 +75,18 @@ Lp1:
             If Board(Row0, LCol).USED Then CheckTouches = True : GoTo 100
             FCol = Col0 : LCol = Col0 + (Length - 1) * Factor(Row0)
             Do While LCol > NumCols : LCol -= NumCols : Loop
+            ' A word across the seam ends at a lower column, so the loop runs on past 80 and
+            ' AtCol folds each column back into 1..80.
+            If LCol < FCol Then LCol += NumCols
             ' Checks the cells directly above and below each letter. Rows 1 and 11 have no
             ' neighbour on one side.
             For CurrCol = FCol To LCol Step Factor(Row0)
+                AtCol = CurrCol : If AtCol > NumCols Then AtCol -= NumCols
                 If Row0 <> 1 Then
-                    If Board(Row0 - 1, CurrCol).USED Then CheckTouches = True : GoTo 100
+                    If Board(Row0 - 1, AtCol).USED Then CheckTouches = True : GoTo 100
                 End If
                 If Row0 <> 11 Then
-                    If Board(Row0 + 1, CurrCol).USED Then CheckTouches = True : GoTo 100
+                    If Board(Row0 + 1, AtCol).USED Then CheckTouches = True : GoTo 100
                 End If
             Next
         End If
@@ -177,8 +181,10 @@ Lp1:
 
                                     Main.TakeBack(False, False)
                                     NumLets = 0
+                                    ' Along the ring, one cell step further per letter, wrapping past 80.
                                     For I As Integer = 0 To (Length - 1)
-                                        NumLets += 1 : Lets(NumLets, 1) = CurrRow + I : Lets(NumLets, 2) = CurrCol
+                                        NumLets += 1 : Lets(NumLets, 1) = CurrRow : Lets(NumLets, 2) = CurrCol + I * Factor(CurrRow)
+                                        If Lets(NumLets, 2) > 80 Then Lets(NumLets, 2) -= 80
                                     Next I
                                     Main.PlayWord1(CurrRow, CurrCol, Wrd, Dir, False, False, False)
                                     Main.CalcScore() : Main.CheckWords()
@@ -227,7 +233,7 @@ Lp1:
                 For Col As Integer = 1 To 80 Step Incr
                     If Board(CurrRow, Col).LETT <> "" Then
                         LetIn = True
-                        If Row > 1 Or Leng <= 4 Then
+                        If CurrRow > 1 Or Leng <= 4 Then
                             LetIn = False
                             I1 = Col
                             I2 = Col + (Leng - 1) * Incr
@@ -246,7 +252,7 @@ Lp1:
                                 For I4 = 0 To (Leng - 1)
                                     String2 = String101.Substring(I4, 1)
                                     Col1 = Col + Incr * I4
-                                    If Col1 > 80 Then Col1 -= 80
+                                    Do While Col1 > 80 : Col1 -= 80 : Loop
                                     Board(CurrRow, Col1).LETT = String2
                                     ' Letter value comes from the Pts groups. A letter in none of
                                     ' them keeps J6 from the previous letter.
@@ -297,7 +303,7 @@ Lp1:
                                 ' candidate is tested on the unchanged board.
                                 For I4 = 0 To (Leng - 1)
                                     Col1 = Col + Incr * I4
-                                    If Col1 > 80 Then Col1 -= 80
+                                    Do While Col1 > 80 : Col1 -= 80 : Loop
                                     Board(CurrRow, Col1).LETT = " "
                                     Board(CurrRow, Col1).PTS = 0
                                 Next I4

@@ -318,7 +318,9 @@ If Plays2(PlayI).DIR = "H" Then
     I = Plays2(PlayI).ROW
     For K = Plays2(PlayI).COL To Plays2(PlayI).COL + Plays2(PlayI).WRD.Length * Fact - Fact Step Fact
         Col1 = K
-        If Col1 > 80 Then Col1 = Col1 - 80
+        Do While Col1 > 80
+            Col1 = Col1 - 80
+        Loop
             If Board(I, Col1).USED = False Then
                 NumLets = NumLets + 1
                 Lets(NumLets, 1) = I

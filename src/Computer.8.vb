@@ -32,6 +32,7 @@ Partial Module Computer
             String1 = Wrds(FirstI)
             If String1.Length >= 3 Then
                 If (String2 = String1.Substring(0, 3)) Then
+                    CurrI = FirstI
                     CheckPrefix = True
                     Exit Do
                 End If
@@ -40,6 +41,7 @@ Partial Module Computer
             String1 = Wrds(LastI)
             If String1.Length >= 3 Then
                 If (String2 = String1.Substring(0, 3)) Then
+                    CurrI = LastI
                     CheckPrefix = True
                     Exit Do
                 End If

@@ -45,7 +45,7 @@ Partial Module Computer
             If Sp < Length + 1 Then CheckFitsWhole = False : GoTo LblSkip
 
             FCol = Col0
-            LCol = Col0 + Length - 1
+            LCol = Col0 + (Length - 1) * Factor(Row0)
             ' Columns past 80 or below 1 wrap around the ring before the lookup.
             For ZinV = FCol To LCol Step Factor(Row0)
                 AtCol = ZinV
@@ -112,7 +112,10 @@ LblSkip:
         Dim Zint2 As Integer
 
         'get length
-        If Dir = "H" Then CurLen = Convert.ToInt32((LCol0 + 1 - FCol0) / Factor(FRow0)) Else CurLen = Convert.ToInt32(LRow0 + 1 - FRow0)
+        If Dir = "H" Then CurLen = Convert.ToInt32((LCol0 - FCol0) / Factor(FRow0)) + 1 Else CurLen = Convert.ToInt32(LRow0 + 1 - FRow0)
+        ' A word across the seam ends at a lower column than it starts, so its cells are counted
+        ' round the ring: 79 to 2 on row 11 is four cells.
+        If Dir = "H" And CurLen < 1 Then CurLen = CurLen + 80 / Factor(FRow0)
 
         'fits or not?
         If CheckFits(FRow0, FCol0, CurLen, Dir) = False Then Exit Sub

@@ -282,9 +282,9 @@ Partial Public Class Main
             I = Plays2(PlayI).ROW
             For Col = Plays2(PlayI).COL To Plays2(PlayI).COL + Plays2(PlayI).WRD.Length * Fact - Fact Step Fact
                 Col1 = Col
-                If Col1 > 80 Then
+                While Col1 > 80
                     Col1 -= 80
-                End If
+                End While
                 If Not Board(I, Col1).USED Then
                     NumLets += 1
                     Lets(NumLets, 1) = I
@@ -484,9 +484,9 @@ Partial Public Class Main
             I = Plays(PlayI).ROW
             For Col = Plays(PlayI).COL To Plays(PlayI).COL + Plays(PlayI).WRD.Length * Fact - Fact Step Fact
                 Col1 = Col
-                If Col1 > 80 Then
+                While Col1 > 80
                     Col1 -= 80
-                End If
+                End While
                 If Not Board(I, Col1).USED Then
                     NumLets += 1
                     Lets(NumLets, 1) = I

@@ -146,7 +146,7 @@ Partial Public Class Main
             I = Row0
             For LetCol = Col0 To Col0 + Word1.Length * Fact - Fact Step Fact
                 Col1 = LetCol
-                If Col1 > 80 Then Col1 = Col1 - 80
+                While Col1 > 80 : Col1 = Col1 - 80 : End While
                 ' The placement above never sets USED, so the cells just filled still read as free
                 ' and this pass lists exactly them, in word order. Lets(n, 1) holds the row and
                 ' Lets(n, 2) the column.

@@ -69,6 +69,73 @@ Public Class ComputerTests
     End Sub
 
     <Fact>
+    Public Sub PrefixSearchesCopyTheWholeRunWhereverItLies()
+        Language = "English"
+        ReadWords()
+        ' The last word is found at the end of the range, not at the first midpoint.
+        Dim Last As String = Wrds(MaxI)
+        Assert.True(MakeShortList(Last))
+        Assert.Equal({Last}, ShortList.Skip(1).Take(NShortList))
+        ' Thousands of words start with S; each is found in them, however deep it lies.
+        Assert.True(MakeShortList("S"))
+        Dim Entries() As String = ShortList.Skip(1).Take(NShortList).ToArray()
+        For Each Entry As String In Entries.Where(Function(E, K) K Mod 97 = 0).Concat({Entries.Last()})
+            Assert.True(MakeShorterList(Entry), Entry)
+            Assert.StartsWith(Entry, ShorterList(1))
+        Next
+    End Sub
+
+    ''' <summary>Puts a tile played on an earlier turn at ring RowX, column ColX.</summary>
+    Private Shared Sub PutTile(ByVal RowX As Integer, ByVal ColX As Integer, ByVal Letter As String)
+        Board(RowX, ColX).LETT = Letter
+        Board(RowX, ColX).PTS = PointsOf(Letter)
+        Board(RowX, ColX).USED = True
+    End Sub
+
+    Private Shared Function FoundPlays() As List(Of String)
+        Return Enumerable.Range(1, PlayNum).Select(Function(K) Plays(K).DIR & Plays(K).ROW & "," & Plays(K).COL & " " & Plays(K).WRD).ToList()
+    End Function
+
+    <Fact>
+    Public Sub CrossSearchesTryEachSecondTileOnItsOwnWord()
+        NewGame(StartMenu.rad2Player)
+        PutTile(3, 1, "T")
+        PutTile(11, 3, "T")
+        SetRack(1, "COA")
+        PlayNum = 0
+        CheckCrossVert()
+        CheckCrossHor()
+        ' C and O are tried as second tiles first, and deeper tiles are tried on COT and OCT.
+        Dim Found As List(Of String) = FoundPlays()
+        For Each Expected As String In {"V1,1 CAT", "V1,1 OAT", "H11,1 CAT", "H11,1 OAT"}
+            Assert.Contains(Expected, Found)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub WholeWordSearchKeepsToFreeCellsAndSeesTouchesAcrossTheSeam()
+        NewGame(StartMenu.rad2Player)
+        Turn = 2
+        ' CAB laid from ring 10 column 1 would need the cell of the T.
+        PutTile(10, 5, "T")
+        PutTile(10, 7, "S")
+        SetRack(1, "CAB")
+        AllPossible()
+        PlayNum = 0
+        CheckWholeWordsHorVer()
+        For Each Play As PlayType In Plays.Skip(1).Take(PlayNum).Where(Function(P) P.DIR = "H")
+            Assert.All(Enumerable.Range(0, Play.WRD.Length), Sub(K) Assert.False(Board(Play.ROW, (Play.COL + K * Factor(Play.ROW) - 1) Mod 80 + 1).USED, Play.WRD))
+        Next
+        ' AT on ring 6 from column 79 runs across the seam to column 1, over the O on ring 7.
+        PutTile(7, 1, "O")
+        SetRack(1, "AT")
+        AllPossible()
+        PlayNum = 0
+        CheckWholeWordsHorVer()
+        Assert.Contains("H6,79 AT", FoundPlays())
+    End Sub
+
+    <Fact>
     Public Sub ExchangeCountsAsAPassBeforeTheComputerTurn()
         NewGame(StartMenu.radLevel1)
         SetRack(1, "QQXXZZV")
