@@ -144,12 +144,14 @@ Partial Public Class Main
 
             TakeBack(False, False)          'take back anything still played
 
-            ' Each placed letter blanks only the first rack slot that matches it. A placed letter
-            ' with no match in the rack leaves the rack unchanged.
+            ' Each placed letter blanks only the first rack slot that matches it, points too, so
+            ' the deductions below count only the tiles left. A placed letter with no match in the
+            ' rack leaves the rack unchanged.
             For M = 0 To String1.Length - 1    'remove from rack played  letters
                 For P = 1 To 7
                     If Rack2(Player, P).LETT = String1.Substring(M, 1) Then
                         Rack2(Player, P).LETT = " "
+                        Rack2(Player, P).PTS = 0
                         Exit For
                     End If
                 Next P

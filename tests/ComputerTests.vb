@@ -69,6 +69,20 @@ Public Class ComputerTests
     End Sub
 
     <Fact>
+    Public Sub RankingCountsOnlyTheTilesLeftOnTheRack()
+        NewGame(StartMenu.rad2Player)
+        SetRack(1, "ZBA")
+        PlayNum = 2
+        Plays(1) = New PlayType With {.ROW = 5, .COL = 1, .DIR = "V", .WRD = "ZA"}
+        Plays(2) = New PlayType With {.ROW = 5, .COL = 1, .DIR = "V", .WRD = "BA"}
+        Game.RankPlays()
+        Dim ZA As PlayType = Plays2.Skip(1).Take(PlayNum2).First(Function(P) P.WRD = "ZA")
+        Dim BA As PlayType = Plays2.Skip(1).Take(PlayNum2).First(Function(P) P.WRD = "BA")
+        ' ZA keeps the B (3 points) on the rack, BA the Z (10 points).
+        Assert.Equal(ZA.SCR - BA.SCR + 10 - 3, ZA.RANK - BA.RANK)
+    End Sub
+
+    <Fact>
     Public Sub PrefixSearchesCopyTheWholeRunWhereverItLies()
         Language = "English"
         ReadWords()
