@@ -472,9 +472,9 @@ Partial Public Class Main
 
    Public Function OpenFileOld() As Boolean
         OpenFileOld = True
+        Dim TemporaryString As FileStream = Nothing
         Try
             FileName = Application.StartupPath & "\Scores\Game SaveW.bin"
-            Dim TemporaryString As FileStream
             Dim OurStream As BinaryReader
             TemporaryString = New FileStream(FileName, FileMode.Open, FileAccess.Read)
             OurStream = New BinaryReader(TemporaryString)
@@ -517,6 +517,8 @@ Partial Public Class Main
             TemporaryString.Close()
         Catch E As Exception
             OpenFileOld = False
+            ' A file that fails part way is closed as well, so it is not left locked.
+            If TemporaryString IsNot Nothing Then TemporaryString.Close()
             MsgBox(E.Message.ToString)
             Exit Function
         End Try
@@ -538,12 +540,15 @@ Partial Public Class Main
         Changed = False
         CurScore = 0
         Me.Text = "Wheel of Words 2.0 " & Language
-        TilesUsed = EnglishTiles
-        If Language = "English" Then TilesUsed = EnglishTiles
-        If Language = "Spanish" Then TilesUsed = SpanishTiles
-        If Language = "German" Then TilesUsed = GermanTiles
-        If Language = "French" Then TilesUsed = FrenchTiles
-        If Language = "Chinese" Then TilesUsed = ChineseTiles
+        ' The bag read from the file is kept; only a file that holds none gets a full starting set.
+        If TilesUsed = "" Then
+            TilesUsed = EnglishTiles
+            If Language = "English" Then TilesUsed = EnglishTiles
+            If Language = "Spanish" Then TilesUsed = SpanishTiles
+            If Language = "German" Then TilesUsed = GermanTiles
+            If Language = "French" Then TilesUsed = FrenchTiles
+            If Language = "Chinese" Then TilesUsed = ChineseTiles
+        End If
         If Not GameOver Then
             ReadWords()
             pnlRack.Enabled = True

@@ -17,6 +17,29 @@ Public Class FileTests
     End Sub
 
     <Fact>
+    Public Sub TheOldBinaryLoaderKeepsTheSavedBag()
+        Using Writer As New IO.BinaryWriter(IO.File.Create(IO.Path.Combine(ScoresFolder, "Game SaveW.bin")))
+            For Cell As Integer = 1 To 11 * 80
+                Writer.Write(" ") : Writer.Write(CShort(0)) : Writer.Write(False) : Writer.Write("NO") : Writer.Write(CShort(0))
+            Next
+            For Slot As Integer = 1 To 2 * 8
+                Writer.Write("A") : Writer.Write(CShort(1))
+            Next
+            Writer.Write("AB  C")
+            Writer.Write(CShort(9)) : Writer.Write(CShort(1)) : Writer.Write(2)
+            For Each Score As Integer In {10, 20, 20, 5, 6, 6}
+                Writer.Write(Score)
+            Next
+            ' A finished game, read back without starting a turn.
+            Writer.Write(True) : Writer.Write(CShort(0)) : Writer.Write(CShort(0))
+            Writer.Write("P1") : Writer.Write("P2") : Writer.Write("English") : Writer.Write(False)
+        End Using
+        Assert.True(Game.OpenFileOld())
+        Assert.Equal("AB  C", TilesUsed)
+        Assert.Equal(3, TilesLeft)
+    End Sub
+
+    <Fact>
     Public Sub AnEmptyOrShortGameFileIsRejectedAndLeftClosed()
         IO.File.WriteAllText(GameFile, "")
         Assert.False(Game.OpenFile())
