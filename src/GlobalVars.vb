@@ -168,6 +168,11 @@ Module GlobalVars
     ''' </summary>
     Public MaxI As Integer
 
+    ''' <summary>
+    ''' GraphOb1 draws on the board and GraphOb2 on the rack. Each drawing routine disposes the
+    ''' Graphics held there before it makes a new one, and a routine that calls another draws on
+    ''' through the field afterwards, never through a copy of its own.
+    ''' </summary>
     Public GraphOb1 As Graphics
     Public GraphOb2 As Graphics
     Public Rect1 As Rectangle

@@ -242,6 +242,7 @@ Partial Public Class Main
             If I = 5 Then BrushLT = Brushes.Green
         End If
 
+        If GraphOb1 IsNot Nothing Then GraphOb1.Dispose()
         GraphOb1 = pnlBoard.CreateGraphics
         OffsetX = 380 : OffsetY = 15
         PicWid = 760 : PicHt = 430

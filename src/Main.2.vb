@@ -9,6 +9,7 @@ Partial Public Class Main
     ''' repainted over what is already there.
     ''' </summary>
     Public Sub DrawBoard(ByVal Redraw As Boolean)
+        If GraphOb1 IsNot Nothing Then GraphOb1.Dispose()
         GraphOb1 = pnlBoard.CreateGraphics()
         ' The board centre is (380, 15), the top middle of the panel, so only the lower half of
         ' the wheel shows. OffsetX equals PicWid / 2.

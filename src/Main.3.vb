@@ -232,6 +232,7 @@ Partial Public Class Main
 
         Dim i As Integer
 
+        If GraphOb2 IsNot Nothing Then GraphOb2.Dispose()
         GraphOb2 = pnlRack.CreateGraphics()
 
         Rect1.X = 0
@@ -281,6 +282,7 @@ Partial Public Class Main
 
     Public Sub DrawGameOver()
 
+        If GraphOb1 IsNot Nothing Then GraphOb1.Dispose()
         GraphOb1 = pnlBoard.CreateGraphics()
 
         Rect1.X = 650
@@ -296,6 +298,7 @@ Partial Public Class Main
 
     Public Sub PressEnter()
 
+        If GraphOb1 IsNot Nothing Then GraphOb1.Dispose()
         GraphOb1 = pnlBoard.CreateGraphics()
 
         Rect1.X = 643
@@ -311,6 +314,7 @@ Partial Public Class Main
 
     Public Sub PleaseWait(ByVal StringX As String)
 
+        If GraphOb1 IsNot Nothing Then GraphOb1.Dispose()
         GraphOb1 = pnlBoard.CreateGraphics()
 
         Rect1.X = 650

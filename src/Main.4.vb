@@ -50,6 +50,7 @@ GWasFound:
 
     Sub DrawTiles()
         ' Drawing from CreateGraphics is not kept, so the next repaint of the panel erases it.
+        If GraphOb1 IsNot Nothing Then GraphOb1.Dispose()
         GraphOb1 = Me.pnlBoard.CreateGraphics
         Rect1.X = 0
         Rect1.Y = 340
@@ -66,6 +67,7 @@ GWasFound:
     End Sub
 
     Sub DrawScore()
+        If GraphOb1 IsNot Nothing Then GraphOb1.Dispose()
         GraphOb1 = Me.pnlBoard.CreateGraphics
         Rect1.X = 620
         Rect1.Y = 345

@@ -8,6 +8,7 @@ Partial Public Class Main
     ''' </summary>
     Public Sub DrawBoardOld2(ByVal Redraw As Boolean)
 
+        If GraphOb1 IsNot Nothing Then GraphOb1.Dispose()
         GraphOb1 = pnlBoard.CreateGraphics
         OffsetX = 380
         OffsetY = 15

@@ -465,59 +465,62 @@ Partial Public Class Main
         fs = New IO.StreamWriter(FileName)
         Dim I As Integer
         Dim J As Integer
+        Try
 
-        ' The line order is the file format: 11 × 80 cells at five lines each, row by row, then
-        ' both racks including slot 0. A loader must read in exactly this order and count.
-        For I = 1 To 11
-            For J = 1 To 80
-                fs.WriteLine(Board(I, J).LETT.ToString)
-                fs.WriteLine(Board(I, J).PTS.ToString)
-                fs.WriteLine(Board(I, J).USED.ToString)
-                fs.WriteLine(Board(I, J).VAL.ToString)
-                fs.WriteLine(Board(I, J).PLAYER.ToString)
-            Next J
-        Next I
+            ' The line order is the file format: 11 × 80 cells at five lines each, row by row, then
+            ' both racks including slot 0. A loader must read in exactly this order and count.
+            For I = 1 To 11
+                For J = 1 To 80
+                    fs.WriteLine(Board(I, J).LETT.ToString)
+                    fs.WriteLine(Board(I, J).PTS.ToString)
+                    fs.WriteLine(Board(I, J).USED.ToString)
+                    fs.WriteLine(Board(I, J).VAL.ToString)
+                    fs.WriteLine(Board(I, J).PLAYER.ToString)
+                Next J
+            Next I
 
-        For I = 1 To 2
-            For J = 0 To 7
-                fs.WriteLine(PlayerTiles(I, J).LETT.ToString)
-                fs.WriteLine(PlayerTiles(I, J).PTS.ToString)
-            Next J
-        Next I
+            For I = 1 To 2
+                For J = 0 To 7
+                    fs.WriteLine(PlayerTiles(I, J).LETT.ToString)
+                    fs.WriteLine(PlayerTiles(I, J).PTS.ToString)
+                Next J
+            Next I
 
-        fs.WriteLine(TilesUsed)
+            fs.WriteLine(TilesUsed)
 
-        ' Even turns map to player 2 and odd turns to player 1.
-        If Turn Mod 2 = 0 Then
-            PlayerX = 2
-        Else
-            PlayerX = 1
-        End If
+            ' Even turns map to player 2 and odd turns to player 1.
+            If Turn Mod 2 = 0 Then
+                PlayerX = 2
+            Else
+                PlayerX = 1
+            End If
 
-        fs.WriteLine(Turn.ToString)
-        fs.WriteLine(Player.ToString)
-        fs.WriteLine(Level.ToString)
+            fs.WriteLine(Turn.ToString)
+            fs.WriteLine(Player.ToString)
+            fs.WriteLine(Level.ToString)
 
-        ' Each player's block here is three lines, and a loader must read the same number.
-        fs.WriteLine(Scores(1, 1).ToString)
-        fs.WriteLine(Scores(2, 1).ToString)
-        fs.WriteLine(Scores(2, 1).ToString)
+            ' Each player's block here is three lines, and a loader must read the same number.
+            fs.WriteLine(Scores(1, 1).ToString)
+            fs.WriteLine(Scores(2, 1).ToString)
+            fs.WriteLine(Scores(2, 1).ToString)
 
-        fs.WriteLine(Scores(1, 2).ToString)
-        fs.WriteLine(Scores(2, 2).ToString)
-        fs.WriteLine(Scores(2, 2).ToString)
+            fs.WriteLine(Scores(1, 2).ToString)
+            fs.WriteLine(Scores(2, 2).ToString)
+            fs.WriteLine(Scores(2, 2).ToString)
 
-        fs.WriteLine(GameOver.ToString)
+            fs.WriteLine(GameOver.ToString)
 
-        fs.WriteLine(CurCol.ToString)
-        fs.WriteLine(CurRow.ToString)
+            fs.WriteLine(CurCol.ToString)
+            fs.WriteLine(CurRow.ToString)
 
-        fs.WriteLine(Name1.ToString)
-        fs.WriteLine(Name2.ToString)
-        fs.WriteLine(Language.ToString)
-        fs.WriteLine(Suggestions.ToString)
-
-        fs.Close()
+            fs.WriteLine(Name1.ToString)
+            fs.WriteLine(Name2.ToString)
+            fs.WriteLine(Language.ToString)
+            fs.WriteLine(Suggestions.ToString)
+        Finally
+            ' A write that throws still releases the file, so it is not left locked.
+            fs.Close()
+        End Try
     End Sub
 
     Sub SaveWorkOld()

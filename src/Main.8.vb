@@ -461,6 +461,7 @@ Partial Public Class Main
     ''' </summary>
     Public Sub DrawBoardOld(ByVal Redraw As Boolean)
 
+        If GraphOb1 IsNot Nothing Then GraphOb1.Dispose()
         GraphOb1 = pnlBoard.CreateGraphics
 
         Wid = 26 : Ht = 26
