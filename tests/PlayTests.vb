@@ -124,6 +124,9 @@ Public Class PlayTests
     <Fact>
     Public Sub ExchangeReturnsTheTypedLettersToTheBag()
         NewHumanGame("QQXCATS")
+        ' The racks drawn at the start leave gaps anywhere in the bag; with the gaps last, the
+        ' returned tiles land in the same place on every run.
+        TilesUsed = TilesUsed.Replace(" ", "").PadRight(TilesUsed.Length)
         Dim Letters As String = Sorted(Rack(1) & TilesUsed)
         Inputs.Enqueue("qxz")
         Raise(Game, "butExchange_Click")
