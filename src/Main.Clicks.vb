@@ -666,7 +666,7 @@ Partial Public Class Main
 
     End Sub
 
-    Private Sub ToolStripMenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
+    Private Sub StartTSMI_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles StartTSMI.Click
 
         Menu1.Show()
         Hide()

@@ -13,12 +13,12 @@ Partial Class Main
     Friend WithEvents pnlRack As System.Windows.Forms.Panel
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents FileMenu1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StartTSMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveExitTSMI As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents HelpTSMI1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InstructionsTSMI1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TwoLetterTSMI1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LettersTSMI1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RedrawToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TSuggestions As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TFind As System.Windows.Forms.ToolStripMenuItem

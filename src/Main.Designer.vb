@@ -32,8 +32,8 @@ Partial Class Main
         Me.pnlRack = New System.Windows.Forms.Panel
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip
         Me.FileMenu1 = New System.Windows.Forms.ToolStripMenuItem
-        Me.ToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem
-        Me.ToolStripMenuItem3 = New System.Windows.Forms.ToolStripMenuItem
+        Me.StartTSMI = New System.Windows.Forms.ToolStripMenuItem
+        Me.SaveExitTSMI = New System.Windows.Forms.ToolStripMenuItem
         Me.RedrawToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.TSuggestions = New System.Windows.Forms.ToolStripMenuItem
         Me.TFind = New System.Windows.Forms.ToolStripMenuItem
@@ -49,9 +49,9 @@ Partial Class Main
         Me.TSug10 = New System.Windows.Forms.ToolStripMenuItem
         Me.RecordsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.HelpTSMI1 = New System.Windows.Forms.ToolStripMenuItem
-        Me.ToolStripMenuItem5 = New System.Windows.Forms.ToolStripMenuItem
-        Me.ToolStripMenuItem6 = New System.Windows.Forms.ToolStripMenuItem
-        Me.ToolStripMenuItem7 = New System.Windows.Forms.ToolStripMenuItem
+        Me.InstructionsTSMI1 = New System.Windows.Forms.ToolStripMenuItem
+        Me.TwoLetterTSMI1 = New System.Windows.Forms.ToolStripMenuItem
+        Me.LettersTSMI1 = New System.Windows.Forms.ToolStripMenuItem
         Me.timeStart = New System.Windows.Forms.Timer(Me.components)
         Me.TimerRack = New System.Windows.Forms.Timer(Me.components)
         Me.MenuStrip1.SuspendLayout()
@@ -269,22 +269,22 @@ Partial Class Main
         '
         'FileMenu1
         '
-        Me.FileMenu1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem2, Me.ToolStripMenuItem3})
+        Me.FileMenu1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.StartTSMI, Me.SaveExitTSMI})
         Me.FileMenu1.Name = "FileMenu1"
         Me.FileMenu1.Size = New System.Drawing.Size(37, 20)
         Me.FileMenu1.Text = "File"
         '
-        'ToolStripMenuItem2
+        'StartTSMI
         '
-        Me.ToolStripMenuItem2.Name = "ToolStripMenuItem2"
-        Me.ToolStripMenuItem2.Size = New System.Drawing.Size(152, 22)
-        Me.ToolStripMenuItem2.Text = "Start"
+        Me.StartTSMI.Name = "StartTSMI"
+        Me.StartTSMI.Size = New System.Drawing.Size(152, 22)
+        Me.StartTSMI.Text = "Start"
         '
-        'ToolStripMenuItem3
+        'SaveExitTSMI
         '
-        Me.ToolStripMenuItem3.Name = "ToolStripMenuItem3"
-        Me.ToolStripMenuItem3.Size = New System.Drawing.Size(152, 22)
-        Me.ToolStripMenuItem3.Text = "Save / Exit"
+        Me.SaveExitTSMI.Name = "SaveExitTSMI"
+        Me.SaveExitTSMI.Size = New System.Drawing.Size(152, 22)
+        Me.SaveExitTSMI.Text = "Save / Exit"
         '
         'RedrawToolStripMenuItem
         '
@@ -384,28 +384,28 @@ Partial Class Main
         '
         'HelpTSMI1
         '
-        Me.HelpTSMI1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem5, Me.ToolStripMenuItem6, Me.ToolStripMenuItem7})
+        Me.HelpTSMI1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.InstructionsTSMI1, Me.TwoLetterTSMI1, Me.LettersTSMI1})
         Me.HelpTSMI1.Name = "HelpTSMI1"
         Me.HelpTSMI1.Size = New System.Drawing.Size(44, 20)
         Me.HelpTSMI1.Text = "Help"
         '
-        'ToolStripMenuItem5
+        'InstructionsTSMI1
         '
-        Me.ToolStripMenuItem5.Name = "ToolStripMenuItem5"
-        Me.ToolStripMenuItem5.Size = New System.Drawing.Size(190, 22)
-        Me.ToolStripMenuItem5.Text = "Instructions"
+        Me.InstructionsTSMI1.Name = "InstructionsTSMI1"
+        Me.InstructionsTSMI1.Size = New System.Drawing.Size(190, 22)
+        Me.InstructionsTSMI1.Text = "Instructions"
         '
-        'ToolStripMenuItem6
+        'TwoLetterTSMI1
         '
-        Me.ToolStripMenuItem6.Name = "ToolStripMenuItem6"
-        Me.ToolStripMenuItem6.Size = New System.Drawing.Size(190, 22)
-        Me.ToolStripMenuItem6.Text = "2 - Letter Words"
+        Me.TwoLetterTSMI1.Name = "TwoLetterTSMI1"
+        Me.TwoLetterTSMI1.Size = New System.Drawing.Size(190, 22)
+        Me.TwoLetterTSMI1.Text = "2 - Letter Words"
         '
-        'ToolStripMenuItem7
+        'LettersTSMI1
         '
-        Me.ToolStripMenuItem7.Name = "ToolStripMenuItem7"
-        Me.ToolStripMenuItem7.Size = New System.Drawing.Size(190, 22)
-        Me.ToolStripMenuItem7.Text = "Letters Not Yet Played"
+        Me.LettersTSMI1.Name = "LettersTSMI1"
+        Me.LettersTSMI1.Size = New System.Drawing.Size(190, 22)
+        Me.LettersTSMI1.Text = "Letters Not Yet Played"
         '
         'TimerRack
         '

@@ -1,7 +1,7 @@
 Partial Public Class Main
     Inherits System.Windows.Forms.Form
 
-    Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
+    Private Sub SaveExitTSMI_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveExitTSMI.Click
 
         Me.Close()
     End Sub
@@ -23,7 +23,7 @@ Partial Public Class Main
 
     End Sub
 
-    Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem6.Click
+    Private Sub TwoLetterTSMI1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TwoLetterTSMI1.Click
 
         If Not Started Then Exit Sub
 
@@ -84,7 +84,7 @@ Partial Public Class Main
 
     End Sub
 
-    Private Sub ToolStripMenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem7.Click
+    Private Sub LettersTSMI1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LettersTSMI1.Click
 
         If Not Started Then Exit Sub
 
@@ -115,7 +115,7 @@ Partial Public Class Main
 
     End Sub
 
-    Private Sub ToolStripMenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem5.Click
+    Private Sub InstructionsTSMI1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InstructionsTSMI1.Click
 
         ' Show returns at once, so the instructions stay open alongside the game.
         Instruct.Show()

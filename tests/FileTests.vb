@@ -6,7 +6,7 @@ Public Class FileTests
         NewGame(StartMenu.radLevel2, StartMenu.radFrench, StartMenu.radSugNo)
         SetRack(1, "ABCDEFG")
         Scores(1, 1) = 31
-        Raise(Game, "ToolStripMenuItem3_Click")
+        Raise(Game, "SaveExitTSMI_Click")
         Dim Lines() As String = IO.File.ReadAllLines(GameFile)
         ' Five lines a cell for 11 x 80 cells, two a rack slot for 2 x 8 slots, then 17 lines.
         Assert.Equal(4400 + 32 + 17, Lines.Length)

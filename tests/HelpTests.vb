@@ -4,7 +4,7 @@ Public Class HelpTests
     <Fact>
     Public Sub InstructionsShowTheRules()
         NewGame(StartMenu.rad2Player)
-        Raise(Game, "ToolStripMenuItem5_Click")
+        Raise(Game, "InstructionsTSMI1_Click")
         Dim Help As Instruct = Global.Wheel_of_Words_2.My.MyProject.Forms.Instruct
         Assert.True(Help.Visible)
         Assert.Contains("A 50 point bonus is given if you use all seven of your letters.", Help.txtInstruct.Text)
@@ -13,7 +13,7 @@ Public Class HelpTests
     <Fact>
     Public Sub TwoLetterWordsComeFromTheChosenList()
         NewGame(StartMenu.rad2Player, StartMenu.RadSpanish)
-        Raise(Game, "ToolStripMenuItem6_Click")
+        Raise(Game, "TwoLetterTSMI1_Click")
         Dim Expected = IO.File.ReadAllLines(IO.Path.Combine(Application.StartupPath, "Words", "Spanish.txt")).Where(Function(W) W.Length = 2)
         Assert.Equal(Expected, Messages.Last().Split({" "c, ChrW(13), ChrW(10)}, StringSplitOptions.RemoveEmptyEntries))
     End Sub
@@ -24,7 +24,7 @@ Public Class HelpTests
         SetRack(1, "AAAAAAA")
         SetRack(2, "ZZZZZZZ")
         TilesUsed = "Q B Q"
-        Raise(Game, "ToolStripMenuItem7_Click")
+        Raise(Game, "LettersTSMI1_Click")
         Assert.Equal("AAAAAAA B " & Space(14) & "QQ " & Space(8) & "ZZZZZZZ ", Messages.Last())
     End Sub
 
@@ -32,11 +32,11 @@ Public Class HelpTests
     Public Sub AFinishedGameResumesWithItsWordList()
         NewGame(StartMenu.rad2Player, StartMenu.radGerman)
         GameOver = True
-        Raise(Game, "ToolStripMenuItem3_Click")
+        Raise(Game, "SaveExitTSMI_Click")
         MaxI = -1
         StartProgram(Function() Started)
         Assert.True(GameOver)
-        Raise(Game, "ToolStripMenuItem6_Click")
+        Raise(Game, "TwoLetterTSMI1_Click")
         Assert.Contains("AB", Messages.Last().Split())
     End Sub
 

@@ -38,7 +38,7 @@ Public Class StartTests
         Player = 2
         Dim Racks As String = Rack(1) & Rack(2)
         Dim Window As Main = Game
-        Raise(Window, "ToolStripMenuItem3_Click")
+        Raise(Window, "SaveExitTSMI_Click")
         Assert.True(Window.IsDisposed)
 
         Board(5, 1).LETT = " "
