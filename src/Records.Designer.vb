@@ -32,7 +32,7 @@ Partial Class Records
         Me.butLevel = New System.Windows.Forms.Button
         Me.butCancel = New System.Windows.Forms.Button
         Me.butDelete = New System.Windows.Forms.Button
-        Me.butPercent = New System.Windows.Forms.Button
+        Me.butLanguage = New System.Windows.Forms.Button
         Me.butUnDelAll = New System.Windows.Forms.Button
         Me.butDelAll = New System.Windows.Forms.Button
         Me.butUndelete = New System.Windows.Forms.Button
@@ -179,17 +179,17 @@ Partial Class Records
         Me.butDelete.Text = "Delete 1"
         Me.butDelete.UseVisualStyleBackColor = False
         '
-        'butPercent
+        'butLanguage
         '
-        Me.butPercent.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
-        Me.butPercent.Enabled = False
-        Me.butPercent.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.butPercent.Location = New System.Drawing.Point(12, 397)
-        Me.butPercent.Name = "butPercent"
-        Me.butPercent.Size = New System.Drawing.Size(87, 34)
-        Me.butPercent.TabIndex = 13
-        Me.butPercent.Text = "Language"
-        Me.butPercent.UseVisualStyleBackColor = False
+        Me.butLanguage.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.butLanguage.Enabled = False
+        Me.butLanguage.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.butLanguage.Location = New System.Drawing.Point(12, 397)
+        Me.butLanguage.Name = "butLanguage"
+        Me.butLanguage.Size = New System.Drawing.Size(87, 34)
+        Me.butLanguage.TabIndex = 13
+        Me.butLanguage.Text = "Language"
+        Me.butLanguage.UseVisualStyleBackColor = False
         '
         'butUnDelAll
         '
@@ -260,7 +260,7 @@ Partial Class Records
         Me.Controls.Add(Me.butUndelete)
         Me.Controls.Add(Me.butUnDelAll)
         Me.Controls.Add(Me.butDelAll)
-        Me.Controls.Add(Me.butPercent)
+        Me.Controls.Add(Me.butLanguage)
         Me.Controls.Add(Me.butCancel)
         Me.Controls.Add(Me.butDelete)
         Me.Controls.Add(Me.butLevel)
@@ -295,7 +295,7 @@ Partial Class Records
     Friend WithEvents butLevel As System.Windows.Forms.Button
     Friend WithEvents butCancel As System.Windows.Forms.Button
     Friend WithEvents butDelete As System.Windows.Forms.Button
-    Friend WithEvents butPercent As System.Windows.Forms.Button
+    Friend WithEvents butLanguage As System.Windows.Forms.Button
     Friend WithEvents butUnDelAll As System.Windows.Forms.Button
     Friend WithEvents butDelAll As System.Windows.Forms.Button
     Friend WithEvents butUndelete As System.Windows.Forms.Button

@@ -41,7 +41,7 @@ Public Class Records
         butLetters.Enabled = False
         butDelete.Enabled = False
         butUndelete.Enabled = False
-        butPercent.Enabled = False
+        butLanguage.Enabled = False
         butCancel.Enabled = False
         butDelAll.Enabled = False
         butUnDelAll.Enabled = False
@@ -57,7 +57,7 @@ Public Class Records
         butLetters.Visible = False
         butDelete.Visible = False
         butUndelete.Visible = False
-        butPercent.Visible = False
+        butLanguage.Visible = False
         butCancel.Visible = False
         butDelAll.Visible = False
         butUnDelAll.Visible = False
@@ -76,7 +76,7 @@ Public Class Records
         butLetters.Enabled = True
         butDelete.Enabled = True
         butUndelete.Enabled = True
-        butPercent.Enabled = True
+        butLanguage.Enabled = True
         butCancel.Enabled = True
         butDelAll.Enabled = True
         butUnDelAll.Enabled = True
@@ -92,7 +92,7 @@ Public Class Records
         butLetters.Visible = True
         butDelete.Visible = True
         butUndelete.Visible = True
-        butPercent.Visible = True
+        butLanguage.Visible = True
         butCancel.Visible = True
         butDelAll.Visible = True
         butUnDelAll.Visible = True
@@ -473,7 +473,7 @@ Public Class Records
             End If
         End If
     End Sub
-    Private Sub butPercent_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butPercent.Click
+    Private Sub butLanguage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butLanguage.Click
         txtRec.Text = "Please wait..."
         Call DisableAll()
         For I As Integer = 1 To NumRecs - 1

@@ -29,7 +29,7 @@ Public Class RecordsTests
             {"butPlayer1_Click", "AMY BOB CAL"}, {"butSugs_Click", "BOB CAL AMY"},
             {"butLevel_Click", "AMY BOB CAL"}, {"butLetters_Click", "BOB CAL AMY"},
             {"butScore1_Click", "AMY CAL BOB"}, {"butPlayer2_Click", "BOB CAL AMY"},
-            {"butScore2_Click", "CAL BOB AMY"}, {"butPercent_Click", "BOB CAL AMY"}}
+            {"butScore2_Click", "CAL BOB AMY"}, {"butLanguage_Click", "BOB CAL AMY"}}
         For Each Sort In Sorts
             Raise(Window, Sort.Key)
             Assert.Equal(Sort.Value, Order(Window))
