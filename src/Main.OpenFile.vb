@@ -472,12 +472,12 @@ Partial Public Class Main
 
    Public Function OpenFileOld() As Boolean
         OpenFileOld = True
-        Dim TemporaryString As FileStream = Nothing
+        Dim OurFile As FileStream = Nothing
         Try
             FileName = Application.StartupPath & "\Scores\Game SaveW.bin"
             Dim OurStream As BinaryReader
-            TemporaryString = New FileStream(FileName, FileMode.Open, FileAccess.Read)
-            OurStream = New BinaryReader(TemporaryString)
+            OurFile = New FileStream(FileName, FileMode.Open, FileAccess.Read)
+            OurStream = New BinaryReader(OurFile)
             ' The binary layout differs in width as well as type. Strings are length-prefixed;
             ' points, player, turn and cursor are Int16; level and scores are Int32. Any width
             ' change shifts every later read.
@@ -514,11 +514,11 @@ Partial Public Class Main
             Language = OurStream.ReadString()
             Suggestions = OurStream.ReadBoolean()
             OurStream.Close()
-            TemporaryString.Close()
+            OurFile.Close()
         Catch E As Exception
             OpenFileOld = False
             ' A file that fails part way is closed as well, so it is not left locked.
-            If TemporaryString IsNot Nothing Then TemporaryString.Close()
+            If OurFile IsNot Nothing Then OurFile.Close()
             MsgBox(E.Message.ToString)
             Exit Function
         End Try
