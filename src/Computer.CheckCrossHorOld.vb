@@ -104,13 +104,13 @@ Partial Module Computer
                 ' treated as empty and skipped.
                 Do
                     I1 += 1
-                    L1 = playerTiles(Player, I1).LETT
+                    L1 = PlayerTiles(Player, I1).LETT
 
                     ' The slot is blanked while its letter is on the board, so deeper levels,
                     ' which skip " " slots, cannot use the same tile twice. With all seven slots
                     ' filled this limits one start cell to 7 × 6 × 5 × 4 × 3 × 2 × 1 = 5040
                     ' orderings at the deepest level.
-                    playerTiles(Player, I1).LETT = " "
+                    PlayerTiles(Player, I1).LETT = " "
                     If L1 <> " " Then
 
                         ' LCol0 becomes the last USED tile of the run touching C1 on the right, or
@@ -208,9 +208,9 @@ Partial Module Computer
                             I2 = 0
                             Do
                                 I2 += 1
-                                L2 = playerTiles(Player, I2).LETT
+                                L2 = PlayerTiles(Player, I2).LETT
 
-                                playerTiles(Player, I2).LETT = " " 'erase tile
+                                PlayerTiles(Player, I2).LETT = " " 'erase tile
                                 If L2 <> " " Then 'if there is a letter in this spot
 
                                     PutWordVert(A, Col2, L2) 'put second letter on this horizontal
@@ -298,9 +298,9 @@ Partial Module Computer
                                             I3 = 0
                                             Do
                                                 I3 += 1
-                                                L3 = playerTiles(Player, I3).LETT
+                                                L3 = PlayerTiles(Player, I3).LETT
 
-                                                playerTiles(Player, I3).LETT = " " 'erase tile
+                                                PlayerTiles(Player, I3).LETT = " " 'erase tile
                                                 If L3 <> " " Then 'if there is a letter in this spot
 
                                                     PutWordVert(A, Col3, L3) 'put next letter on this horizontal
@@ -369,9 +369,9 @@ Partial Module Computer
                                                             I4 = 0
                                                             Do
                                                                 I4 += 1
-                                                                L4 = playerTiles(Player, I4).LETT
+                                                                L4 = PlayerTiles(Player, I4).LETT
 
-                                                                playerTiles(Player, I4).LETT = " " 'erase tile
+                                                                PlayerTiles(Player, I4).LETT = " " 'erase tile
                                                                 If L4 <> " " Then 'if there is a letter in this spot
 
                                                                     PutWordVert(A, Col4, L4) 'put next letter on this horizontal
@@ -440,9 +440,9 @@ Partial Module Computer
                                                                             I5 = 0
                                                                             Do
                                                                                 I5 += 1
-                                                                                L5 = playerTiles(Player, I5).LETT
+                                                                                L5 = PlayerTiles(Player, I5).LETT
 
-                                                                                playerTiles(Player, I5).LETT = " " 'erase tile
+                                                                                PlayerTiles(Player, I5).LETT = " " 'erase tile
                                                                                 If L5 <> " " Then 'if there is a letter in this spot
 
                                                                                     PutWordVert(A, Col5, L5) 'put next letter on this horizontal
@@ -511,9 +511,9 @@ Partial Module Computer
                                                                                             I6 = 0
                                                                                             Do
                                                                                                 I6 += 1
-                                                                                                L6 = playerTiles(Player, I6).LETT
+                                                                                                L6 = PlayerTiles(Player, I6).LETT
 
-                                                                                                playerTiles(Player, I6).LETT = " " 'erase tile
+                                                                                                PlayerTiles(Player, I6).LETT = " " 'erase tile
                                                                                                 If L6 <> " " Then 'if there is a letter in this spot
 
                                                                                                     PutWordVert(A, Col6, L6) 'put next letter on this horizontal
@@ -582,9 +582,9 @@ Partial Module Computer
                                                                                                             I7 = 0
                                                                                                             Do
                                                                                                                 I7 += 1
-                                                                                                                L7 = playerTiles(Player, I7).LETT
+                                                                                                                L7 = PlayerTiles(Player, I7).LETT
 
-                                                                                                                playerTiles(Player, I7).LETT = " " 'erase tile
+                                                                                                                PlayerTiles(Player, I7).LETT = " " 'erase tile
                                                                                                                 If L7 <> " " Then 'if there is a letter in this spot
 
                                                                                                                     PutWordVert(A, Col7, L7) 'put next letter on this horizontal
@@ -639,7 +639,7 @@ Partial Module Computer
                                                                                                                 ' Writing the letter back makes the slot usable
                                                                                                                 ' again by the next slot tried at this level and by
                                                                                                                 ' the outer levels.
-                                                                                                                playerTiles(Player, I7).LETT = L7
+                                                                                                                PlayerTiles(Player, I7).LETT = L7
                                                                                                             Loop Until I7 = 7
                                                                                                             ' The deeper search moved LCol0; the word of the tile before Col7 ends on the cell before Col7.
                                                                                                             LCol0 = Col7 - Fact
@@ -650,7 +650,7 @@ Partial Module Computer
                                                                                                     RemoveWordVert(A, Col6, L6)
                                                                                                 End If
 
-                                                                                                playerTiles(Player, I6).LETT = L6
+                                                                                                PlayerTiles(Player, I6).LETT = L6
                                                                                             Loop Until I6 = 7
                                                                                             ' The deeper search moved LCol0; the word of the tile before Col6 ends on the cell before Col6.
                                                                                             LCol0 = Col6 - Fact
@@ -661,7 +661,7 @@ Partial Module Computer
                                                                                     RemoveWordVert(A, Col5, L5)
                                                                                 End If
 
-                                                                                playerTiles(Player, I5).LETT = L5
+                                                                                PlayerTiles(Player, I5).LETT = L5
                                                                             Loop Until I5 = 7
                                                                             ' The deeper search moved LCol0; the word of the tile before Col5 ends on the cell before Col5.
                                                                             LCol0 = Col5 - Fact
@@ -672,7 +672,7 @@ Partial Module Computer
                                                                     RemoveWordVert(A, Col4, L4)
                                                                 End If
 
-                                                                playerTiles(Player, I4).LETT = L4
+                                                                PlayerTiles(Player, I4).LETT = L4
                                                             Loop Until I4 = 7
                                                             ' The deeper search moved LCol0; the word of the tile before Col4 ends on the cell before Col4.
                                                             LCol0 = Col4 - Fact
@@ -683,7 +683,7 @@ Partial Module Computer
                                                     RemoveWordVert(A, Col3, L3)
                                                 End If
 
-                                                playerTiles(Player, I3).LETT = L3
+                                                PlayerTiles(Player, I3).LETT = L3
                                             Loop Until I3 = 7
                                             ' The deeper search moved LCol0; the word of the tile before Col3 ends on the cell before Col3.
                                             LCol0 = Col3 - Fact
@@ -695,14 +695,14 @@ Partial Module Computer
                                 End If
                                 ' The slot is written back whether or not its letter was played,
                                 ' since an empty slot simply gets " " again.
-                                playerTiles(Player, I2).LETT = L2
+                                PlayerTiles(Player, I2).LETT = L2
                             Loop Until I2 = 7
                         End If
                         RemoveWordVert(A, C1, L1) 'replace 1st letter with ' '
                     End If
                     ' After the seventh slot, every slot holds the letter it had when this cell
                     ' was reached, so the next C1 starts from the same rack.
-                    playerTiles(Player, I1).LETT = L1
+                    PlayerTiles(Player, I1).LETT = L1
                 Loop Until I1 = 7
             Next C1
         Next A

@@ -107,10 +107,10 @@ Partial Module Computer
                     ' while its letter is on the board. The deeper loops skip blank letters, so
                     ' they cannot use the same tile twice. Two slots holding the same letter are
                     ' both tried, so an identical play can be recorded twice.
-                    For i1 = 1 To 7 'Look at the player's 1st letter.
+                    For I1 = 1 To 7 'Look at the player's 1st letter.
 
-                        L1 = PlayerTiles(Player, i1).LETT
-                        PlayerTiles(Player, i1).LETT = " "
+                        L1 = PlayerTiles(Player, I1).LETT
+                        PlayerTiles(Player, I1).LETT = " "
 
                         ' A blank slot holds no tile. Its blank value is still written back at the
                         ' end of the pass.
@@ -221,10 +221,10 @@ Partial Module Computer
                                 End If
                                 If Board(LRow0, Col).USED = False Then LRow0 -= 1
                                 If LRow0 < Row2 Then LRow0 = Row2
-                                For i2 = 1 To 7
+                                For I2 = 1 To 7
 
-                                    L2 = PlayerTiles(Player, i2).LETT
-                                    PlayerTiles(Player, i2).LETT = " "
+                                    L2 = PlayerTiles(Player, I2).LETT
+                                    PlayerTiles(Player, I2).LETT = " "
                                     ' The column must hold at least as many unused squares as
                                     ' tiles placed so far. The deeper loops require 3 through 7.
                                     If L2 <> " " And NumSpaces >= 2 Then
@@ -312,9 +312,9 @@ Partial Module Computer
                                                     LRow0 -= 1
                                                 End If
                                                 If LRow0 < Row3 Then LRow0 = Row3
-                                                For i3 = 1 To 7
-                                                    L3 = PlayerTiles(Player, i3).LETT
-                                                    PlayerTiles(Player, i3).LETT = " "
+                                                For I3 = 1 To 7
+                                                    L3 = PlayerTiles(Player, I3).LETT
+                                                    PlayerTiles(Player, I3).LETT = " "
                                                     ' Blank slots, including slots already holding L1 or
                                                     ' L2, are skipped.
                                                     If L3 <> " " And NumSpaces >= 3 Then
@@ -386,10 +386,10 @@ Partial Module Computer
                                                                 End If
                                                                 If Board(LRow0, Col).USED = False Then LRow0 -= 1
                                                                 If LRow0 < Row4 Then LRow0 = Row4
-                                                                For i4 = 1 To 7
+                                                                For I4 = 1 To 7
 
-                                                                    L4 = PlayerTiles(Player, i4).LETT
-                                                                    PlayerTiles(Player, i4).LETT = " "
+                                                                    L4 = PlayerTiles(Player, I4).LETT
+                                                                    PlayerTiles(Player, I4).LETT = " "
                                                                     If L4 <> " " And NumSpaces >= 4 Then
 
                                                                         PutWordVert(Row4, Col, L4)
@@ -453,10 +453,10 @@ Partial Module Computer
                                                                                 End If
                                                                                 If Board(LRow0, Col).USED = False Then LRow0 -= 1
                                                                                 If LRow0 < Row5 Then LRow0 = Row5
-                                                                                For i5 = 1 To 7
+                                                                                For I5 = 1 To 7
 
-                                                                                    L5 = PlayerTiles(Player, i5).LETT
-                                                                                    PlayerTiles(Player, i5).LETT = " "
+                                                                                    L5 = PlayerTiles(Player, I5).LETT
+                                                                                    PlayerTiles(Player, I5).LETT = " "
                                                                                     If L5 <> " " And NumSpaces >= 5 Then
 
                                                                                         PutWordVert(Row5, Col, L5)
@@ -521,10 +521,10 @@ Partial Module Computer
                                                                                                 End If
                                                                                                 If Board(LRow0, Col).USED = False Then LRow0 -= 1
                                                                                                 If LRow0 < Row6 Then LRow0 = Row6
-                                                                                                For i6 = 1 To 7
+                                                                                                For I6 = 1 To 7
 
-                                                                                                    L6 = PlayerTiles(Player, i6).LETT
-                                                                                                    PlayerTiles(Player, i6).LETT = " "
+                                                                                                    L6 = PlayerTiles(Player, I6).LETT
+                                                                                                    PlayerTiles(Player, I6).LETT = " "
                                                                                                     If L6 <> " " And NumSpaces >= 6 Then
 
                                                                                                         PutWordVert(Row6, Col, L6)
@@ -590,10 +590,10 @@ Partial Module Computer
 
                                                                                                                 If Board(LRow0, Col).USED = False Then LRow0 -= 1
                                                                                                                 If LRow0 < Row7 Then LRow0 = Row7
-                                                                                                                For i7 = 1 To 7
+                                                                                                                For I7 = 1 To 7
 
-                                                                                                                    L7 = PlayerTiles(Player, i7).LETT
-                                                                                                                    PlayerTiles(Player, i7).LETT = " "
+                                                                                                                    L7 = PlayerTiles(Player, I7).LETT
+                                                                                                                    PlayerTiles(Player, I7).LETT = " "
                                                                                                                     ' A seventh tile is the last. There is no deeper
                                                                                                                     ' level, so only the check and record follow.
                                                                                                                     If L7 <> " " And NumSpaces >= 7 Then
@@ -647,9 +647,9 @@ Partial Module Computer
 
                                                                                                                     ' The slot is restored whether or not it held a
                                                                                                                     ' tile, so the rack ends each pass as it began.
-                                                                                                                    PlayerTiles(Player, i7).LETT = L7
+                                                                                                                    PlayerTiles(Player, I7).LETT = L7
 
-                                                                                                                Next i7
+                                                                                                                Next I7
                                                                                                                 ' The deeper search moved LRow0; the word of the tile before Row7 ends on the row above Row7.
                                                                                                                 LRow0 = Row7 - 1
 
@@ -664,9 +664,9 @@ Partial Module Computer
 
                                                                                                     End If
 
-                                                                                                    PlayerTiles(Player, i6).LETT = L6
+                                                                                                    PlayerTiles(Player, I6).LETT = L6
 
-                                                                                                Next i6
+                                                                                                Next I6
                                                                                                 ' The deeper search moved LRow0; the word of the tile before Row6 ends on the row above Row6.
                                                                                                 LRow0 = Row6 - 1
 
@@ -678,9 +678,9 @@ Partial Module Computer
 
                                                                                     End If
 
-                                                                                    PlayerTiles(Player, i5).LETT = L5
+                                                                                    PlayerTiles(Player, I5).LETT = L5
 
-                                                                                Next i5
+                                                                                Next I5
                                                                                 ' The deeper search moved LRow0; the word of the tile before Row5 ends on the row above Row5.
                                                                                 LRow0 = Row5 - 1
 
@@ -692,9 +692,9 @@ Partial Module Computer
 
                                                                     End If
 
-                                                                    PlayerTiles(Player, i4).LETT = L4
+                                                                    PlayerTiles(Player, I4).LETT = L4
 
-                                                                Next i4
+                                                                Next I4
                                                                 ' The deeper search moved LRow0; the word of the tile before Row4 ends on the row above Row4.
                                                                 LRow0 = Row4 - 1
 
@@ -706,9 +706,9 @@ Partial Module Computer
 
                                                     End If
 
-                                                    PlayerTiles(Player, i3).LETT = L3
+                                                    PlayerTiles(Player, I3).LETT = L3
 
-                                                Next i3
+                                                Next I3
                                                 ' The deeper search moved LRow0; the word of the tile before Row3 ends on the row above Row3.
                                                 LRow0 = Row3 - 1
 
@@ -722,9 +722,9 @@ Partial Module Computer
 
                                     ' Restoring after the removal keeps the rack and the board
                                     ' consistent when the next slot is tried.
-                                    PlayerTiles(Player, i2).LETT = L2
+                                    PlayerTiles(Player, I2).LETT = L2
 
-                                Next i2
+                                Next I2
 
                             End If
 
@@ -736,9 +736,9 @@ Partial Module Computer
 
                         ' After the last slot the rack again holds all of its tiles, which the
                         ' next start row and the next column depend on.
-                        PlayerTiles(Player, i1).LETT = L1
+                        PlayerTiles(Player, I1).LETT = L1
 
-                    Next i1
+                    Next I1
 
                 End If
 

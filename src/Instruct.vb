@@ -4,9 +4,9 @@
 ''' </summary>
 Public Class Instruct
     Private Sub Instruct_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        ' The timer is re-enabled only while started is true, so closing help before a game begins
+        ' The timer is re-enabled only while Started is True, so closing help before a game begins
         ' leaves Main.Timer1 as it was.
-        If started Then
+        If Started Then
             Main.Timer1.Enabled = True
         End If
     End Sub
