@@ -168,10 +168,7 @@ Partial Public Class Main
                             MyPoints(2) = P4
                             MyPoints(3) = P3
 
-
-                            Dim pPoints() As Point = MyPoints
-
-                            GraphOb1.FillPolygon(Brushes.DarkGray, pPoints)
+                            GraphOb1.FillPolygon(Brushes.DarkGray, MyPoints)
                         End If
                     Next R
 
@@ -242,10 +239,7 @@ Partial Public Class Main
                             MyPoints(2) = P4
                             MyPoints(3) = P3
 
-
-                            Dim pPoints() As Point = MyPoints
-
-                            GraphOb1.FillPolygon(Brushes.DarkGray, pPoints)
+                            GraphOb1.FillPolygon(Brushes.DarkGray, MyPoints)
                         End If
                     Next RR
                 End If

@@ -279,9 +279,8 @@ Partial Public Class Main
     Private Sub timeStart_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timeStart.Tick
         ' The timer is disabled first so the start-up work runs only once.
         timeStart.Enabled = False
-        Dim boolOK As Boolean = OpenFile()
         ' If OpenFile fails, the menu form is shown again and this form is hidden.
-        If Not boolOK Then
+        If Not OpenFile() Then
             Menu1.Show()
             Me.Hide()
         End If
