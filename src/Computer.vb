@@ -112,7 +112,7 @@ LblSkip:
         Dim Zint2 As Integer
 
         'get length
-        If Dir = "H" Then CurLen = Convert.ToInt32((LCol0 - FCol0) / Factor(FRow0)) + 1 Else CurLen = Convert.ToInt32(LRow0 + 1 - FRow0)
+        If Dir = "H" Then CurLen = Convert.ToInt32((LCol0 - FCol0) / Factor(FRow0)) + 1 Else CurLen = LRow0 + 1 - FRow0
         ' A word across the seam ends at a lower column than it starts, so its cells are counted
         ' round the ring: 79 to 2 on row 11 is four cells.
         If Dir = "H" And CurLen < 1 Then CurLen = CurLen + 80 / Factor(FRow0)

@@ -406,7 +406,7 @@ Partial Public Class Main
         If Level = 5 Then Exit Sub
 
         '       Determine row
-        Row1 = Convert.ToInt32(Int(Math.Sqrt((CInt(e.Y) - 15) ^ 2 + (CInt(e.X) - 380) ^ 2) / 35.0 + 0.5))
+        Row1 = Convert.ToInt32(Int(Math.Sqrt((e.Y - 15) ^ 2 + (e.X - 380) ^ 2) / 35.0 + 0.5))
         If Row1 < 1 Then Row1 = 1
         If Row1 > 11 Then Row1 = 11
 
@@ -418,7 +418,7 @@ Partial Public Class Main
                 Angle = 90
             End If
         Else
-            Angle = System.Math.Atan((CInt(e.X) - 380) / (CInt(e.Y) - 15)) * 180 / Math.PI
+            Angle = System.Math.Atan((e.X - 380) / (e.Y - 15)) * 180 / Math.PI
         End If
 
         Select Case Row1

@@ -519,7 +519,7 @@ Partial Public Class Main
             OpenFileOld = False
             ' A file that fails part way is closed as well, so it is not left locked.
             If OurFile IsNot Nothing Then OurFile.Close()
-            MsgBox(E.Message.ToString)
+            MsgBox(E.Message)
             Exit Function
         End Try
         CurLet = 0

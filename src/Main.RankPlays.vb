@@ -91,7 +91,7 @@ Partial Public Class Main
 
         NumUsed = 0 'determine num tiles used
         For I = 0 To TilesUsed.Length - 1
-            If Not CStr(TilesUsed(I)) = " " Then NumUsed = NumUsed + 1
+            If Not TilesUsed(I) = " " Then NumUsed = NumUsed + 1
         Next I
 
         For R = 1 To PlayNum2                       'determine word deduction

@@ -471,17 +471,17 @@ Partial Public Class Main
             ' both racks including slot 0. A loader must read in exactly this order and count.
             For I = 1 To 11
                 For J = 1 To 80
-                    fs.WriteLine(Board(I, J).LETT.ToString)
+                    fs.WriteLine(Board(I, J).LETT)
                     fs.WriteLine(Board(I, J).PTS.ToString)
                     fs.WriteLine(Board(I, J).USED.ToString)
-                    fs.WriteLine(Board(I, J).VAL.ToString)
+                    fs.WriteLine(Board(I, J).VAL)
                     fs.WriteLine(Board(I, J).PLAYER.ToString)
                 Next J
             Next I
 
             For I = 1 To 2
                 For J = 0 To 7
-                    fs.WriteLine(PlayerTiles(I, J).LETT.ToString)
+                    fs.WriteLine(PlayerTiles(I, J).LETT)
                     fs.WriteLine(PlayerTiles(I, J).PTS.ToString)
                 Next J
             Next I
@@ -513,9 +513,9 @@ Partial Public Class Main
             fs.WriteLine(CurCol.ToString)
             fs.WriteLine(CurRow.ToString)
 
-            fs.WriteLine(Name1.ToString)
-            fs.WriteLine(Name2.ToString)
-            fs.WriteLine(Language.ToString)
+            fs.WriteLine(Name1)
+            fs.WriteLine(Name2)
+            fs.WriteLine(Language)
             fs.WriteLine(Suggestions.ToString)
         Finally
             ' A write that throws still releases the file, so it is not left locked.

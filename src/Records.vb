@@ -158,7 +158,7 @@ Public Class Records
             String1 = String1 & " "
             String1 = String1 & Recs(K).TILES.ToString
             String1 = String1 & " "
-            String1 = String1 & Recs(K).LANG.ToString
+            String1 = String1 & Recs(K).LANG
             String1 = String1 & " "
             String1 = String1 & Recs(K).SUG.ToString
             String1 = String1 & " "
@@ -309,14 +309,14 @@ Public Class Records
                 ' If every record is marked, the first one in the current sort order is still
                 ' written, so the file never ends up with no records.
                 If Recs(I).DEL = False Or (LetIn = False And I = 1) Then
-                    FileOut.WriteLine(Recs(I).NAME1.ToString)
+                    FileOut.WriteLine(Recs(I).NAME1)
                     FileOut.WriteLine(Recs(I).SCORE1.ToString)
-                    FileOut.WriteLine(Recs(I).NAME2.ToString)
+                    FileOut.WriteLine(Recs(I).NAME2)
                     FileOut.WriteLine(Recs(I).SCORE2.ToString)
                     FileOut.WriteLine(Recs(I).TILES.ToString)
                     FileOut.WriteLine(Recs(I).LEVEL.ToString)
-                    FileOut.WriteLine(Recs(I).DATE1.ToString)
-                    FileOut.WriteLine(Recs(I).LANG.ToString)
+                    FileOut.WriteLine(Recs(I).DATE1)
+                    FileOut.WriteLine(Recs(I).LANG)
                     FileOut.WriteLine(Recs(I).SUG.ToString)
                 End If
             Next
