@@ -85,7 +85,7 @@ Lp1:
                 If Row0 <> 1 Then
                     If Board(Row0 - 1, AtCol).USED Then CheckTouches = True : GoTo 100
                 End If
-                If Row0 <> 11 Then
+                If Row0 <> NumRows Then
                     If Board(Row0 + 1, AtCol).USED Then CheckTouches = True : GoTo 100
                 End If
             Next
@@ -96,10 +96,10 @@ Lp1:
                 If Board(Row0 - 1, Col0).USED Then CheckTouches = True : GoTo 100
             End If
             ' The cell below the last letter exists only while Row0 + Length stays within row 11.
-            If (Row0 + Length) <= 11 Then
+            If (Row0 + Length) <= NumRows Then
                 If Board(Row0 + Length, Col0).USED = True Then CheckTouches = True : GoTo 100
             End If
-            If (Row0 + Length - 1) > 11 Then CheckTouches = False : Exit Function
+            If (Row0 + Length - 1) > NumRows Then CheckTouches = False : Exit Function
             For CurrRow As Integer = Row0 To (Row0 + Length - 1)
                 ' Checks the cells on either side of each letter, one Factor step apart on that
                 ' letter's row, wrapping both ways.

@@ -284,11 +284,10 @@ Public Class Records
 
         Response = MsgBox("DELETE forever the records marked with a 'D'?", MsgBoxStyle.YesNoCancel)
 
-        ' MsgBox returns 2 for Cancel, which keeps the form open. It returns 6 for Yes, which
-        ' rewrites the file. No (7) skips the write and closes.
-        If Response = 2 Then Exit Sub
+        ' Cancel keeps the form open. Yes rewrites the file. No skips the write and closes.
+        If Response = vbCancel Then Exit Sub
 
-        If (Response = 6) Then
+        If (Response = vbYes) Then
 
             FileName = System.Windows.Forms.Application.StartupPath & "\Scores\Scores1.txt"
             ' Passing False truncates the file. The whole file is then rebuilt from the in-memory
