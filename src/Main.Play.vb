@@ -188,7 +188,7 @@ GWasFound:
                         CurCol = 0
                         CurRow = 0
                         DrawBoard(True)
-                        FinishGame(True) '(Supply a dummy argument because this sub requires one)
+                        FinishGame(True)
                         Exit Sub
                     End If
                 Else
